@@ -45,3 +45,13 @@ Namespace My
         End Property
     End Class
 End Namespace
+
+Namespace My
+    Friend Module MySettingsProperty
+        Friend ReadOnly Property Settings() As Global.ZS_6143AF.My.MySettings
+            Get
+                Return Global.ZS_6143AF.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace

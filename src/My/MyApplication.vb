@@ -1,0 +1,11 @@
+Namespace My
+    Partial Friend Class MyApplication
+        Public Sub New()
+            Me.SaveMySettingsOnExit = True
+        End Sub
+
+        Protected Overrides Sub OnCreateMainForm()
+            Me.MainForm = Global.ZS_6143AF.Form1
+        End Sub
+    End Class
+End Namespace
