@@ -2,6 +2,7 @@ Public Class Form1
 
     Private ComPort As String
     Private RecvDataBuff As String
+    Private RecvDataLock As New Object
     Private Delegate Sub Delegate_RcvDataToText(ByVal data As String)
 
     'フォームロード
@@ -48,7 +49,9 @@ Public Class Form1
         TextBox2.Text = ""
         ' The buffer is emptied only here, before each send, so data received later is appended to
         ' the previous reply.
-        RecvDataBuff = ""
+        SyncLock RecvDataLock
+            RecvDataBuff = ""
+        End SyncLock
         If SerialPort1.IsOpen = False Then
             Exit Sub
         End If
@@ -66,8 +69,10 @@ Public Class Form1
 
         ' ReadExisting can return only part of a reply, so pieces are joined until a CR/LF
         ' arrives.
-        RecvDataBuff = RecvDataBuff & _
-            SerialPort1.ReadExisting
+        SyncLock RecvDataLock
+            RecvDataBuff = RecvDataBuff & _
+                SerialPort1.ReadExisting
+        End SyncLock
 
         '終端文字列(CRLF)を受信完了と判断
         If InStr(RecvDataBuff, vbCrLf) = 0 Then
@@ -75,9 +80,9 @@ Public Class Form1
         End If
 
         args(0) = RecvDataBuff
-        ' DataReceived runs on a worker thread, so the text box is updated through Invoke on the
-        ' UI thread.
-        Invoke(New Delegate_RcvDataToText(AddressOf subRcvDataToText), args)
+        ' DataReceived runs on a worker thread, so the text box is updated through BeginInvoke on
+        ' the UI thread, which does not wait for it while closing the port waits for this handler.
+        BeginInvoke(New Delegate_RcvDataToText(AddressOf subRcvDataToText), args)
 
     End Sub
 

@@ -19,14 +19,21 @@ Public Class Form1Tests
         form.ComboBox1.SelectedItem = LoopbackPort
     End Sub
 
-    ' Does the runtime's part, which Mono leaves out: raises DataReceived once the bytes are in.
+    ' Does the runtime's part, which Mono leaves out: raises DataReceived on a worker thread once
+    ' the bytes are in, and waits for the handler while the UI thread is busy, as closing the port
+    ' does; then the UI thread shows what the handler handed it.
     Private Shared Sub RaiseDataReceived(port As SerialPort, bytes As Integer)
         Dim deadline = Date.Now.AddSeconds(5)
         While port.BytesToRead < bytes AndAlso Date.Now < deadline
             Threading.Thread.Sleep(20)
         End While
         Dim args = Activator.CreateInstance(GetType(SerialDataReceivedEventArgs), BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, New Object() {SerialData.Chars}, Nothing)
-        GetType(SerialPort).GetMethod("OnDataReceived", BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, New Type() {GetType(SerialDataReceivedEventArgs)}, Nothing).Invoke(port, New Object() {args})
+        Dim handler As New Threading.Thread(Sub() GetType(SerialPort).GetMethod("OnDataReceived", BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, New Type() {GetType(SerialDataReceivedEventArgs)}, Nothing).Invoke(port, New Object() {args}))
+        handler.Start()
+        Dim returned = handler.Join(2000)
+        Windows.Forms.Application.DoEvents()
+        handler.Join()
+        Assert.True(returned, "the DataReceived handler waited for the UI thread")
     End Sub
 
     <Fact>
